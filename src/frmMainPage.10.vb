@@ -236,8 +236,8 @@ Partial Public Class frmMainPage
             o_box_authorization_ticket.Text = "" 'new ticket if folder is not found.
             o_box_authorization_ticket.Refresh()
 
-            box_ralnetra_folder_id = "" ' new ralnetra folder id if folder is not found.
-            o_box_ralnetra_folder_id.Text = ""
+            box_mydocpublisher_folder_id = "" ' new ralnetra folder id if folder is not found.
+            o_box_mydocpublisher_folder_id.Text = ""
             box_authorization_ticket = ""
             l_box_validation_status.Text = "Validation In Progress"
             l_box_validation_status.Refresh()
@@ -247,14 +247,14 @@ Partial Public Class frmMainPage
 
             If box_account_invalid_sw = False Then
 
-                If box_ralnetra_folder_id <> "" Then
+                If box_mydocpublisher_folder_id <> "" Then
                     l_box_validation_status.Text = "Validation Successful"
                     o_box_login.Text = box_login
                     o_box_password.Text = box_password
                     o_box_account_disk_available.Text = box_account_disk_available
                     o_box_account_disk_used.Text = box_account_disk_used
                     o_box_authorization_ticket.Text = box_authorization_ticket
-                    o_box_ralnetra_folder_id.Text = box_ralnetra_folder_id
+                    o_box_mydocpublisher_folder_id.Text = box_mydocpublisher_folder_id
                 Else
                     l_box_validation_status.Text = "Validation Failed"
                     MsgBox("The required 'RalneTra' folder is missing from your Box.com account." & vbCrLf & vbCrLf & "Please create this folder and try the validation again.", MsgBoxStyle.Critical, "Missing Box.com Folder")
@@ -302,8 +302,8 @@ Partial Public Class frmMainPage
 
                     o_box_authorization_ticket.Text = "" 'new ticket if folder is not found.
                     o_box_authorization_ticket.Refresh()
-                    box_ralnetra_folder_id = "" ' new ralnetra folder id if folder is not found.
-                    o_box_ralnetra_folder_id.Text = ""
+                    box_mydocpublisher_folder_id = "" ' new ralnetra folder id if folder is not found.
+                    o_box_mydocpublisher_folder_id.Text = ""
                     box_authorization_ticket = ""
 
 

@@ -18,9 +18,9 @@ Partial Public Class frmMainPage
 
 
         '-- initialize log file  -------------------------------------------------------------------------------------------------------------------------------------------
-        Call obreren_log("FSCA,  ", "")
-        Call obreren_log("FSCA, APPLICATION BEGIN", "====================================================================================================")
-        Call obreren_log("FSCA, APPLICATION VERSION", Application.ProductVersion)
+        Call mdp_log("FSCA,  ", "")
+        Call mdp_log("FSCA, APPLICATION BEGIN", "====================================================================================================")
+        Call mdp_log("FSCA, APPLICATION VERSION", Application.ProductVersion)
 
 
         '-- center screen  ------------------------------------------------------------------------------------------------------------------------------------------------

@@ -120,7 +120,7 @@ Partial Public Class frmMainPage
                             attrName = currentNode.ChildNodes.Item(x).Attributes.Item(z).Name.ToString()
                             attrValue = currentNode.ChildNodes.Item(x).Attributes.Item(z).Value.ToString()
 
-                            If attrName = "OBREREN_Name" Then
+                            If attrName = "MDP_Name" Then
                                 obrerenFileName = attrValue
                             End If
                             If attrName = "Category" Then
@@ -196,7 +196,7 @@ Partial Public Class frmMainPage
                             If attrName = "Original_Name" Then
                                 originalNameText = attrValue
                             End If
-                            If attrName = "OBREREN_Name" Then
+                            If attrName = "MDP_Name" Then
                                 obrerenNameText = attrValue
                             End If
                             If attrName = "Category" Then
@@ -367,7 +367,7 @@ Partial Public Class frmMainPage
                     ' previous location is lost.
                     o_previous_profile_folder.Text = i_profile_folder.Text
                     i_profile_folder.Text = FD.SelectedPath
-                    obreren_log(product_id & ", Profile Folder", "Selected new profile folder:  " & i_profile_folder.Text)
+                    mdp_log(product_id & ", Profile Folder", "Selected new profile folder:  " & i_profile_folder.Text)
                 End If
             End If
 

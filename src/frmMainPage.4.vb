@@ -127,7 +127,7 @@ Partial Public Class frmMainPage
                 ' ************** setup table
                 '
                 mystatement = "SELECT *,'[" & Now & "]' as ROWDATE,'[ROWEND]' as ROWEND "
-                mystatement = mystatement & "from obreren_client_folder "
+                mystatement = mystatement & "from mdp_client_folder "
                 mystatement = mystatement & "where site_id = '[SID]' "
                 ' Machine and user names are embedded in single-quoted literals, so each quote is
                 ' doubled.
@@ -139,7 +139,7 @@ Partial Public Class frmMainPage
                 mystatement = mystatement & "order by row_id desc"
                 webdata_sql = mystatement
                 webdata.ShowDialog()
-                obreren_log(product_id & ", Save Setup(a)", webdata_rowcnt)
+                mdp_log(product_id & ", Save Setup(a)", webdata_rowcnt)
                 Try
                     ' Rows are read newest first (order by row_id desc), so row 1 is kept. The
                     ' row_ids from index 2 up to webdata_rowcnt - 1 are joined for the delete,
@@ -150,10 +150,10 @@ Partial Public Class frmMainPage
                             myrowid = myrowid & webdata_fields(i, get_column_id("row_id"))
                             If i <> webdata_rowcnt - 1 Then myrowid = myrowid & ","
                         Next
-                        mystatement = "delete obreren_client_folder where site_id = '[SID]' and row_id in (" & myrowid & ") and " & random_and_for_query()
+                        mystatement = "delete mdp_client_folder where site_id = '[SID]' and row_id in (" & myrowid & ") and " & random_and_for_query()
                         ' -1 is the value of True in Visual Basic. The logged text shows
                         ' "table_name_" in place of the table prefix.
-                        If log_sql_statements = -1 Then obreren_log(product_id & ", Save Setup", ">>>>>QUERY(23):  " & Replace(mystatement, "obreren_", "table_name_", 1, -1, CompareMethod.Binary))
+                        If log_sql_statements = -1 Then mdp_log(product_id & ", Save Setup", ">>>>>QUERY(23):  " & Replace(mystatement, "mdp_", "table_name_", 1, -1, CompareMethod.Binary))
                         webdata_sql = mystatement
                         webdata.ShowDialog()
                     End If
@@ -162,7 +162,7 @@ Partial Public Class frmMainPage
                 ' delete above. Zero inserts a new row; anything else updates every row that
                 ' matches this site, machine, user and application.
                 If webdata_rowcnt = 0 Then
-                    mystatement = "insert into obreren_client_folder (site_id,  computer_id, security_id,folder,client_application,folder_type) "
+                    mystatement = "insert into mdp_client_folder (site_id,  computer_id, security_id,folder,client_application,folder_type) "
                     mystatement = mystatement & "select "
                     mystatement = mystatement & "'[SID]',"
                     mystatement = mystatement & "'" & Replace(System.Environment.MachineName.ToString, "'", "''") & "',"
@@ -176,7 +176,7 @@ Partial Public Class frmMainPage
                     webdata.ShowDialog()
                     myrowid = ""
                 Else
-                    mystatement = "update obreren_client_folder set folder = '" & Replace(i_profile_folder.Text, "'", "''") & "' "
+                    mystatement = "update mdp_client_folder set folder = '" & Replace(i_profile_folder.Text, "'", "''") & "' "
                     mystatement = mystatement & "where site_id = '[SID]' "
                     mystatement = mystatement & "and computer_id = '" & Replace(System.Environment.MachineName.ToString, "'", "''") & "' "
                     mystatement = mystatement & "and security_id = '" & Replace(System.Environment.UserName.ToString, "'", "''") & "' "
@@ -260,7 +260,7 @@ Partial Public Class frmMainPage
                         ' *** get box information
                         '
                         mystatement = "SELECT *,'[" & Now & "]' as ROWDATE,'[ROWEND]' as ROWEND "
-                        mystatement = mystatement & "from obreren_ftp "
+                        mystatement = mystatement & "from mdp_ftp "
                         mystatement = mystatement & "where site_id = '[SID]' "
                         mystatement = mystatement & "and account_type = 'BOX' "
                         mystatement = mystatement & "and " & random_and_for_query()

@@ -114,7 +114,7 @@ Partial Public Class frmMainPage
                         If validate_file_folder(i_delete_folder.Text) = False Then
                             delete_folder_validation = 0
                         End If
-                        If folder_validation = -1 And folder_validation = -1 Then
+                        If folder_validation = -1 And delete_folder_validation = -1 Then
                             ' Nothing is written unless an edit has set o_profile_changed, as the
                             ' email TextChanged handler does.
                             If o_profile_changed.Checked Then
