@@ -16,7 +16,12 @@ Public Class webdata
         Me.ShowInTaskbar = False
     End Sub
 
-    Private Sub webdata_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    ' Each ShowDialog shows the form again: the statement runs once the dialog's loop has started.
+    Private Sub webdata_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Me.Visible Then Me.BeginInvoke(New MethodInvoker(AddressOf run_and_close))
+    End Sub
+
+    Private Sub run_and_close()
         run_statement()
         Me.Close()
     End Sub

@@ -39,6 +39,11 @@ Public Module FormDriver
         ui.IsBackground = True
         ui.Start()
         ready.WaitOne(60000)
+        AddHandler AppDomain.CurrentDomain.ProcessExit,
+            Sub()
+                form.BeginInvoke(New MethodInvoker(AddressOf Application.ExitThread))
+                ui.Join(10000)
+            End Sub
     End Sub
 
     Private Sub start_service()
@@ -55,7 +60,10 @@ Public Module FormDriver
 
     Private Sub answer_message_boxes(ByVal sender As Object, ByVal e As EventArgs)
         For Each open_form As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If open_form.GetType().Name = "MessageBoxForm" Then
+            If TypeOf open_form Is frmAbout Then
+                messages.Add(open_form.Text)
+                open_form.Close()
+            ElseIf open_form.GetType().Name = "MessageBoxForm" Then
                 Dim text As String = open_form.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(open_form)
                 messages.Add(open_form.Text & ": " & text)
                 open_form.DialogResult = If(answers.Count > 0, answers.Dequeue(), DialogResult.OK)
