@@ -482,7 +482,7 @@ Partial Public Class frmMainPage
             l_display_start_date.Visible = False
             i_display_start_date.Visible = False
             ' Hidden, the picker still carries a value, so it is set to the current time.
-            i_display_start_date.Text = Now
+            i_display_start_date.Value = Now
         End If
         If i_display_start.Text = "As Selected" Then
             l_display_start_date.Visible = True
@@ -502,7 +502,7 @@ Partial Public Class frmMainPage
             l_display_end_date.Visible = False
             i_display_end_date.Visible = False
             ' The hidden end date is set far in the future to stand for no expiry.
-            i_display_end_date.Text = "12/31/2099"
+            i_display_end_date.Value = #12/31/2099#
         End If
         If i_display_end.Text = "As Selected" Then
             l_display_end_date.Visible = True

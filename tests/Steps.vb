@@ -79,7 +79,49 @@ Public Module Steps
         form.i_display_start.Items.AddRange({"Immediately", "As Selected"})
         form.i_display_end.Items.Clear()
         form.i_display_end.Items.AddRange({"Does Not Expire", "As Selected"})
+        form.o_tabs.SelectedTab = form.profiles_tab
         form.o_login_sw.Checked = False
+    End Sub
+
+    ''' <summary>The profile file with one profile for each (category, upload folder, delete folder).</summary>
+    Public Sub write_profiles(ParamArray profiles As String()())
+        Dim xml As String = "<?xml version=""1.0""?><Library>"
+        For Each profile As String() In profiles
+            xml &= "<Profile><Site_ID>" & form.i_site_id.Text & "</Site_ID><Category>" & profile(0) & "</Category><Upload_Folder>" & profile(1) &
+                "</Upload_Folder><Sync_Folder>" & If(profile(2) = "", "Y", "N") & "</Sync_Folder><File_Type_Filter /><Delete_Folder>" & profile(2) &
+                "</Delete_Folder><Approval_Email_Address /><Display_Start>Immediately</Display_Start><Display_Start_Date /><Display_End>Does Not Expire</Display_End><Display_End_Date /><Security_ID>" &
+                Environment.UserName & "</Security_ID></Profile>"
+        Next
+        File.WriteAllText(Path.Combine(profile_folder, "MDPFSCA_" & form.i_site_id.Text & "_" & Environment.UserName & ".xml"), xml & "</Library>")
+    End Sub
+
+    ''' <summary>The history file with one uploaded file for each (uploaded name, category).</summary>
+    Public Sub write_history(ParamArray files As String()())
+        Dim xml As String = "<?xml version=""1.0""?><History>"
+        For Each uploaded As String() In files
+            xml &= "<File Original_Name=""original " & uploaded(0) & """ MDP_Name=""" & uploaded(0) & """ Category=""" & uploaded(1) &
+                """ Size=""1024"" Date=""2026-12-01"" Owner=""" & Environment.UserName & """ Source=""/source"" />"
+        Next
+        File.WriteAllText(Path.Combine(profile_folder, "MDPFSCA_" & form.i_site_id.Text & "_" & Environment.UserName & "_history.xml"), xml & "</History>")
+    End Sub
+
+    Public Function new_folder(ByVal name As String) As String
+        Dim folder As String = Path.Combine(work_folder, name)
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    ''' <summary>The rows a query gives on the web service stand-in.</summary>
+    Public Function count(ByVal from_where As String) As Integer
+        run_sql("select count(*) as cnt from " & from_where)
+        Return CInt(webdata_functions.webdata_fields(1, 0))
+    End Function
+
+    ''' <summary>Bundle mode: the FSCollector.exe and DShuttle.exe stand-ins in the working folder.</summary>
+    Public Sub bundle_mode()
+        For Each program As String In {"FSCollector.exe", "DShuttle.exe"}
+            File.Copy(Path.Combine(Application.StartupPath, program), Path.Combine(work_folder, program))
+        Next
     End Sub
 
     ''' <summary>
