@@ -9,6 +9,7 @@ for project in src/FSCollectorAdmin.vbproj stubs/webservice/dbquery.vbproj stubs
 done
 if [ "${1:-}" = "--bundle" ]; then
   cp stubs/FSCollector/bin/Debug/FSCollector.exe stubs/DShuttle/bin/Debug/DShuttle.exe src/bin/Debug/
+  chmod +x src/bin/Debug/FSCollector.exe src/bin/Debug/DShuttle.exe  # Mono starts a program only when it is executable
 else
   rm -f src/bin/Debug/FSCollector.exe src/bin/Debug/DShuttle.exe
 fi

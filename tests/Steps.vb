@@ -121,6 +121,7 @@ Public Module Steps
     Public Sub bundle_mode()
         For Each program As String In {"FSCollector.exe", "DShuttle.exe"}
             File.Copy(Path.Combine(Application.StartupPath, program), Path.Combine(work_folder, program))
+            Process.Start("chmod", "+x " & program).WaitForExit()
         Next
     End Sub
 
