@@ -52,13 +52,14 @@ Public Class ProcessTests
                     click(form.b_folder_monitor_on_2)
                     Assert.True(form.t_folder_monitor.Enabled)
                 End Sub)
+        ' The tick ends by setting the interval chosen in i_monitor_interval.
         For wait As Integer = 1 To 100
-            If messages.Count > 0 Then Exit For
+            If form.t_folder_monitor.Interval = 15 * 60000 Then Exit For
             Threading.Thread.Sleep(100)
         Next
+        Assert.Equal(15 * 60000, form.t_folder_monitor.Interval)
         Assert.StartsWith("Missing Software: The required software (FSCollector.exe and/or DShuttle.exe)", messages.First())
         on_form(Sub()
-                    Assert.Equal(15 * 60000, form.t_folder_monitor.Interval)
                     click(form.b_folder_monitor_off_2)
                     Assert.False(form.t_folder_monitor.Enabled)
                     click(form.b_folder_monitor_on_2)

@@ -4,10 +4,14 @@ Public Class StartTests
     Public Sub start_shows_only_the_login_tab_and_creates_the_configuration()
         new_test()
         on_form(Sub()
-                    Assert.Equal(1, form.o_tabs.TabPages.Count)
-                    Assert.Same(form.o_tabs_login, form.o_tabs.TabPages(0))
-                    Assert.True(File.Exists(Path.Combine(Application.StartupPath, "MDPFSCAconfig.xml")))
-                    Assert.Equal(2, form.Menu.MenuItems.Count)
+                    File.Delete(config_file)
+                    Using started As New frmMainPage
+                        started.Show()
+                        Assert.Equal({started.o_tabs_login}, started.o_tabs.TabPages.Cast(Of TabPage))
+                        Assert.NotNull(load_xml(config_file).SelectSingleNode("/Configuration"))
+                        Assert.Equal({"&File", "&Help"}, started.Menu.MenuItems.Cast(Of MenuItem).Select(Function(item) item.Text))
+                        started.Close()
+                    End Using
                 End Sub)
     End Sub
 

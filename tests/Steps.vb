@@ -136,15 +136,16 @@ Public Module Steps
         Process.Start("chmod", "+x '" & trap & "'").WaitForExit()
     End Sub
 
-    ''' <summary>What the traps caught, as paths relative to the working folder.</summary>
-    Public Function shell_log() As String()
+    ''' <summary>What the traps caught, as paths relative to the working folder, once they are expected.</summary>
+    Public Function shell_log(Optional ByVal expected As Integer = 1) As String()
         Dim log As String = Path.Combine(work_folder, "shell.log")
+        Dim caught As String() = {}
         For wait As Integer = 1 To 50
-            If File.Exists(log) Then Exit For
+            If File.Exists(log) Then caught = File.ReadAllLines(log)
+            If caught.Length >= expected Then Exit For
             Thread.Sleep(100)
         Next
-        If Not File.Exists(log) Then Return {}
-        Return File.ReadAllLines(log).Select(Function(line) line.Substring(work_folder.Length + 1)).ToArray()
+        Return caught.Select(Function(line) line.Substring(work_folder.Length + 1)).ToArray()
     End Function
 
 End Module
