@@ -48,4 +48,26 @@ Public Class LoginTests
                 End Sub)
     End Sub
 
+    <Fact>
+    Public Sub a_site_message_is_turned_off_at_login_and_a_system_lockout_stops_it()
+        new_test()
+        on_form(Sub()
+                    Dim site_id As String = new_site()
+                    run_sql("insert into mdp_user_message (site_id, message) values ('" & site_id & "', 'Your site moves tonight.')")
+                    ' The message box itself shows only when the program has no command line arguments.
+                    click(form.b_login_2)
+                    Assert.Single(messages, Function(message) message.StartsWith("Not Licensed: "))
+                    Assert.Equal(0, count("mdp_user_message where site_id = '" & site_id & "' and active = 'Y'"))
+
+                    messages.Clear()
+                    run_sql("insert into mdp_user_message (site_id, message, user_lockout) values ('SYSTEM', 'Closed for maintenance.', 'Y')")
+                    Try
+                        click(form.b_login_2)
+                    Finally
+                        run_sql("update mdp_user_message set active = 'N' where site_id = 'SYSTEM'")
+                    End Try
+                    Assert.Empty(messages)
+                End Sub)
+    End Sub
+
 End Class
