@@ -1,7 +1,5 @@
 Public Class LoginTests
 
-
-
     Private Sub log_in(ByVal site_id As String, ByVal email As String, ByVal password As String)
         File.WriteAllText(config_file, "<?xml version=""1.0""?><Configuration />")
         on_form(Sub()
