@@ -214,7 +214,7 @@ Partial Public Class frmMainPage
         If InStr(LCase(webdata_functions.webdata_url), "localhost") > 0 Then
             System.Diagnostics.Process.Start("http://localhost:10269/admin/autologin.aspx?" & querystring)
         Else
-            System.Diagnostics.Process.Start("http://www.portalhost.example/admin/autologin.aspx?" & querystring)
+            System.Diagnostics.Process.Start("https://www.portalhost.example/admin/autologin.aspx?" & querystring)
         End If
     End Sub
 
@@ -266,7 +266,7 @@ Partial Public Class frmMainPage
                 MsgBox("Invalid Box.com account information." & vbCrLf & vbCrLf & "Please confirm userid/password  and try again.", MsgBoxStyle.Critical, "Invalid Box.com Account")
             End If
         Catch ex As Exception
-
+            l_box_validation_status.Text = "Validation Failed"
         End Try
 
     End Sub

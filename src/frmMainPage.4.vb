@@ -60,6 +60,7 @@ Partial Public Class frmMainPage
                         If nodes.NodeType = XmlNodeType.XmlDeclaration Then
                             Continue For
                         End If
+                        mysite_id = "" : mysite_name = "" : myuser_id = "" : myuser_password = "" : myprofile_folder = ""
                         ' Children are matched by name, so their order within an Account does not
                         ' matter.
                         For i = 0 To nodes.ChildNodes.Count - 1
@@ -377,6 +378,8 @@ Partial Public Class frmMainPage
             Dim i As Integer
             Dim nodes As XmlNode
             For Each nodes In xmlnode
+                mycategory = "" : myupload_folder = "" : mydelete_folder = "" : mysync_folder = "" : myfile_type_filter = "" : myapproval_email = ""
+                mydisplay_start = "" : mydisplay_start_date = "" : mydisplay_end = "" : mydisplay_end_date = ""
                 For i = 0 To nodes.ChildNodes.Count - 1
                     Dim myconfig_value As String = nodes.ChildNodes.Item(i).Name.ToString
                     Select Case True

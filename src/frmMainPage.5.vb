@@ -299,7 +299,7 @@ Partial Public Class frmMainPage
 
                     Else
                         mdp_log(product_id & ", Login", "Invalid login credentials.")
-                        MsgBox("Invalid login.  Please check your account credentials and try again.", MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.SystemModal, "Invalid Credentials")
+                        MsgBox("Invalid login.  Please check your account credentials and try again.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Invalid Credentials")
 
                         p_profiles.Enabled = False
                         p_delete.Enabled = False

@@ -185,6 +185,8 @@ Partial Public Class frmMainPage
                                                 site_id = ""
                                                 profile_category = ""
                                                 upload_folder = ""
+                                                sync_folder = "" : file_type_filter = "" : delete_folder = "" : approval_email_address = ""
+                                                display_start = "" : display_start_date = "" : display_end = "" : display_end_date = "" : security_id = ""
                                                 k = 0
                                                 If myXmlNode.NodeType = XmlNodeType.XmlDeclaration Then
                                                 Else

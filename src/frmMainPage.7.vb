@@ -80,6 +80,7 @@ Partial Public Class frmMainPage
                 Else
                     For s = 0 To h_node.ChildNodes.Count - 1
                         poldname = ""
+                        file_category = ""
                         z_filename = ""
                         z_filesize = ""
                         z_filedate = ""
@@ -215,6 +216,7 @@ Partial Public Class frmMainPage
             mdp_log(product_id & ", Process Documents", "Category count cannot be zero.")
             MsgBox("To process documents, there must add at least one category.", MsgBoxStyle.SystemModal, "Missing Category")
         End If
+        process1.Dispose()
         mdp_log(product_id & ", Process Documents", "Routine End.")
         Me.Cursor = Cursors.Default
     End Sub
@@ -227,7 +229,7 @@ Partial Public Class frmMainPage
         Dim process_folder As String
         Dim security_id As String = ""
         Dim sc_folder As String = ""
-        Dim history_file As String = ""
+        Dim history_file As String = "MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & "_history.xml"
         mdp_log(product_id & ", Counting Files", "Routine Begin.")
         mdp_log(product_id & ", Counting Files", "Selecting Profile+FSCA+" & System.Environment.MachineName.ToString & ".")
         Dim sql As String = "SELECT *,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "
@@ -269,15 +271,16 @@ Partial Public Class frmMainPage
 
         End Try
         cnt_documents = 0
-        If webdata_rowcnt > 0 Then
+        ' A profile folder that no longer exists on this machine holds no file to count.
+        If webdata_rowcnt > 0 AndAlso System.IO.Directory.Exists(webdata_fields(1, get_column_id("folder"))) Then
             process_folder = webdata_fields(1, get_column_id("folder"))
             Dim oFolder As New System.IO.DirectoryInfo(process_folder)
             Dim oFiles() As System.IO.FileInfo
             oFiles = oFolder.GetFiles
             For Each oFileInfo As System.IO.FileInfo In oFiles
-                ' The found name is lowercased before comparing. It must equal
-                ' mdpfsca_<site>_<user>.xml as built here.
-                If LCase(System.IO.Path.GetFileName(oFileInfo.FullName)) = "mdpfsca_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml" Then
+                ' Both names are lowercased before comparing, so the found name matches
+                ' mdpfsca_<site>_<user>.xml in any case.
+                If LCase(System.IO.Path.GetFileName(oFileInfo.FullName)) = LCase("mdpfsca_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml") Then
                     Try
                         Dim xdoc As New System.Xml.XmlDocument
                         xdoc.Load(oFileInfo.FullName)

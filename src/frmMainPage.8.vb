@@ -109,7 +109,7 @@ Partial Public Class frmMainPage
                     End If
                     webdata_sql = my_sqlx
                     webdata.ShowDialog()
-                    If webdata_rowcnt > 0 Then Exit For
+                    If webdata_rowcnt > 0 AndAlso webdata_fields(1, get_column_id("cnt")) > 0 Then Exit For
                     System.Threading.Thread.Sleep(5000)
                 Next
 
@@ -159,7 +159,7 @@ Partial Public Class frmMainPage
                     End If
                     webdata_sql = my_sqlx
                     webdata.ShowDialog()
-                    If webdata_rowcnt > 0 Then Exit For
+                    If webdata_rowcnt > 0 AndAlso webdata_fields(1, get_column_id("cnt")) > 0 Then Exit For
                     System.Threading.Thread.Sleep(5000)
                 Next
 
@@ -189,11 +189,12 @@ Partial Public Class frmMainPage
 
         mdp_log(product_id + ", Save FS Config", "Watch Folder = " + folder_test)
 
+        Dim xmlWriter As XmlTextWriter = Nothing
         Try
             mdp_log(product_id + ", Save FS Config", "Output FS Config XML file begin.")
             ' The file in the startup folder is replaced on every save. With Nothing as the
             ' encoding it is written as UTF-8.
-            Dim xmlWriter As XmlTextWriter = New XmlTextWriter(Application.StartupPath + "\" + "MDPFSCconfig.xml", Nothing)
+            xmlWriter = New XmlTextWriter(Application.StartupPath + "\" + "MDPFSCconfig.xml", Nothing)
             xmlWriter.Indentation = 2
             xmlWriter.Formatting = Formatting.Indented
             xmlWriter.WriteStartDocument()
@@ -218,8 +219,8 @@ Partial Public Class frmMainPage
             ' Approval is always written as off, with a single entry for the first category.
             xmlWriter.WriteElementString("Enable_Category_Approval", "No")
             xmlWriter.WriteStartElement("Approval")
-            ' This throws when the category list is empty. The Catch then logs the error and the
-            ' rest of the file is not written.
+            ' This throws when the category list is empty. The Catch then logs the error, the
+            ' rest of the file is not written and the file is closed.
             xmlWriter.WriteAttributeString("Category", i_category.Items(0))
             xmlWriter.WriteAttributeString("Required", "No")
             xmlWriter.WriteAttributeString("Email_Address", "")
@@ -232,6 +233,7 @@ Partial Public Class frmMainPage
             mdp_log(product_id + ", Save FS Config", "Output FS Config XML file end.")
         Catch ex As Exception
             mdp_log(product_id + ", Save FS Config", "Error:  " + ex.ToString)
+            If xmlWriter IsNot Nothing Then xmlWriter.Close()
         End Try
 
         'now, check and see if this user_id exists...
@@ -391,8 +393,6 @@ Partial Public Class frmMainPage
         For i = 1 To webdata_rowcnt - 1
             my_message = webdata_fields(i, get_column_id("message"))
 
-            send_event_log_message = my_message
-
 
             my_lockout = webdata_fields(i, get_column_id("user_lockout"))
 
@@ -423,27 +423,24 @@ Partial Public Class frmMainPage
         Next
 
         If send_user_message <> "" Then
-            ' The box and the log entry only appear when the program was started with no
-            ' command-line arguments.
+            ' The box and the log entry only appear, and the shown messages are only turned off,
+            ' when the program was started with no command-line arguments.
             If Command() = "" Then
                 mdp_log(product_id + ", User Message", send_event_log_message)
                 MsgBox(send_user_message, MsgBoxStyle.Exclamation, "Service Alert")
 
-            End If
-            ' my_site and my_repeating hold the last row's values only. This update turns off
-            ' every message for the site, not just that row.
-            If my_site <> "SYSTEM" Then
-                If my_repeating = "Y" Then
-                Else
+                ' Rows are ordered by site_id descending, so the last row is a site row whenever
+                ' one was shown. Only the shown site messages that are not repeating are turned
+                ' off.
+                If my_site <> "SYSTEM" Then
                     my_sql = "update mdp_user_message set active = 'N' "
-                    my_sql += "where site_id = '[SID]' "
+                    my_sql += "where site_id = '[SID]' and active = 'Y' and product_id = '' and coalesce(repeating, 'N') <> 'Y' "
                     my_sql += "and " + random_and_for_query()
 
                     webdata_sql = my_sql
                     webdata.ShowDialog()
 
                 End If
-
             End If
         End If
 

@@ -33,15 +33,18 @@ Partial Public Class frmMainPage
             sql = sql & "WHERE     (dbo.mdp_product.active = 'Y') and " & random_and_for_query()
             webdata_sql = sql
             webdata.ShowDialog()
-            ma = webdata_fields(1, get_column_id("version_major"))
-            mi = webdata_fields(1, get_column_id("version_minor"))
-            mr = webdata_fields(1, get_column_id("version_revision"))
             Dim upd_check As Integer
             upd_check = 0
-            If My.Application.Info.Version.Major < ma Then
-                upd_check = -1
-            ElseIf My.Application.Info.Version.Minor < mi Then
-                upd_check = -1
+            ' With no active product row there is no version to compare.
+            If webdata_rowcnt > 0 Then
+                ma = webdata_fields(1, get_column_id("version_major"))
+                mi = webdata_fields(1, get_column_id("version_minor"))
+                mr = webdata_fields(1, get_column_id("version_revision"))
+                If My.Application.Info.Version.Major < ma Then
+                    upd_check = -1
+                ElseIf My.Application.Info.Version.Major = ma And My.Application.Info.Version.Minor < mi Then
+                    upd_check = -1
+                End If
             End If
             If upd_check = -1 Then
                 ' Only launches without command-line arguments show the notice or can lock the
@@ -191,9 +194,9 @@ Partial Public Class frmMainPage
                         file_part = Path.GetFileNameWithoutExtension(pdoc)
                         ' InStr is 1-based, so the prefix runs up to and including the first "-";
                         ' "ABC123-2.pdf" gives "ABC123-". A name without "-" gives an empty
-                        ' prefix.
+                        ' prefix and is no pending transaction.
                         file_part = file_part.Substring(0, InStr(file_part, "-"))
-                        If InStr(i_uploaded_file_list.Text, file_part) > 0 And Path.GetExtension(i_uploaded_file_list.Text) = Path.GetExtension(pdoc) Then
+                        If file_part <> "" And InStr(i_uploaded_file_list.Text, file_part) > 0 And Path.GetExtension(i_uploaded_file_list.Text) = Path.GetExtension(pdoc) Then
                             mdp_check = -1
                             Exit For
                         End If
@@ -310,8 +313,8 @@ Partial Public Class frmMainPage
         insert_folder = ""
 
         ' ReDim(100, ...) allows indexes 0 to 100, so up to 101 profiles fit. One more raises an
-        ' exception, the Catch below discards the temporary file and the main profile file stays
-        ' as it was.
+        ' exception, the Catch below discards the temporary file, the main profile file stays as
+        ' it was and a message says so.
         arr_size = 100
         ReDim arr_prof(arr_size, 9)
         ReDim prof_src(arr_size, 4)
@@ -473,6 +476,7 @@ Partial Public Class frmMainPage
                     ' temporary file.
                     XMLieWriter.Close()
                     Kill(new_xml_file)
+                    MsgBox("The profile list could not be read, so the '" & i_category.Text & "' profile was not deleted from it.", MsgBoxStyle.Exclamation + MsgBoxStyle.SystemModal, "Profile Not Deleted")
                 End Try
 
             End If

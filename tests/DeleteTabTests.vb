@@ -37,6 +37,8 @@ Public Class DeleteTabTests
         answers.Enqueue(DialogResult.Yes)
         on_form(Sub()
                     uploaded_files()
+                    ' A file without "-" in the upload folder is no pending transaction.
+                    File.WriteAllText(Path.Combine(upload, "notes.pdf"), "not uploaded")
                     form.i_uploaded_file_list.SelectedIndex = 0
                     click(form.b_delete_document_2)
                     Assert.Equal(1, count("mdp_document where site_id = '" & site_id & "' and file_name = 'ABC-1.pdf' and ready_to_delete = 'Y' and active = 'N' and display = 'N'"))

@@ -47,15 +47,16 @@ Public Class LoginTests
     End Sub
 
     <Fact>
-    Public Sub a_site_message_is_turned_off_at_login_and_a_system_lockout_stops_it()
+    Public Sub a_site_message_that_is_not_shown_stays_active_and_a_system_lockout_stops_login()
         new_test()
         on_form(Sub()
                     Dim site_id As String = new_site()
                     run_sql("insert into mdp_user_message (site_id, message) values ('" & site_id & "', 'Your site moves tonight.')")
-                    ' The message box itself shows only when the program has no command line arguments.
+                    ' The message box shows, and the message is turned off, only when the program has
+                    ' no command line arguments; the test runner has some.
                     click(form.b_login_2)
                     Assert.Single(messages, Function(message) message.StartsWith("Not Licensed: "))
-                    Assert.Equal(0, count("mdp_user_message where site_id = '" & site_id & "' and active = 'Y'"))
+                    Assert.Equal(1, count("mdp_user_message where site_id = '" & site_id & "' and active = 'Y'"))
 
                     messages.Clear()
                     run_sql("insert into mdp_user_message (site_id, message, user_lockout) values ('SYSTEM', 'Closed for maintenance.', 'Y')")

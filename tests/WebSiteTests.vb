@@ -26,6 +26,13 @@ Public Class WebSiteTests
             Assert.Equal("333|user@example.com|secret|" & button.Value, decrypt(opened.Substring(opened.IndexOf("?") + 1)))
         Next
         Assert.Equal(8, shell_log(8).Length)
+
+        ' With the production address the page goes over HTTPS.
+        webdata_functions.webdata_url = production_url
+        Dim production_page As String = "https://www.portalhost.example/admin/autologin.aspx?" & encrypt("333|user@example.com|secret|/myaccount.aspx")
+        trap_shell(production_page)
+        on_form(Sub() click(form.b_web_site_my_account))
+        Assert.Equal(production_page, shell_log(9).Last())
     End Sub
 
     <Fact>
