@@ -476,7 +476,7 @@ Partial Public Class frmMainPage
                     ' temporary file.
                     XMLieWriter.Close()
                     Kill(new_xml_file)
-                    MsgBox("The profile list could not be read, so the '" & i_category.Text & "' profile was not deleted from it.", MsgBoxStyle.Exclamation + MsgBoxStyle.SystemModal, "Profile Not Deleted")
+                    MsgBox("The profile list could not be updated, so the '" & i_category.Text & "' profile was not deleted from it.", MsgBoxStyle.Exclamation + MsgBoxStyle.SystemModal, "Profile Not Deleted")
                 End Try
 
             End If
