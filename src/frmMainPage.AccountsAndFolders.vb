@@ -66,7 +66,7 @@ Partial Public Class frmMainPage
         Try
             Dim xmlDoc As New XmlDocument
             xmlDoc.XmlResolver = Nothing
-            xmlDoc.Load(i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & ".xml")
+            xmlDoc.Load(i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml")
             For Each profile As XmlNode In xmlDoc.GetElementsByTagName("Profile")
                 If except_category Is Nothing OrElse profile.SelectSingleNode("Category")?.InnerText <> except_category Then
                     For Each folder_node As XmlNode In profile.SelectNodes("Upload_Folder|Delete_Folder")

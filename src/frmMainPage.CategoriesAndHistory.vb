@@ -39,7 +39,7 @@ Partial Public Class frmMainPage
             ' The profile path is built from folder, site and current Windows user, e.g. folder
             ' C:\Profiles, site S1, user user1 gives C:\Profiles\MDPFSCA_S1_user1.xml. The history
             ' file adds _history before .xml.
-            strProfileFile = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & ".xml"
+            strProfileFile = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml"
 
             xmlDoc.Load(strProfileFile)
             xmlProfiles = xmlDoc.GetElementsByTagName("Profile")
@@ -49,7 +49,7 @@ Partial Public Class frmMainPage
                 'Loop through the nodes in the profile
                 For x = 0 To currentNode.ChildNodes.Count - 1
 
-                    If currentNode.ChildNodes.Item(x).Name.ToString() = "Category" Then
+                    If currentNode.ChildNodes.Item(x).Name = "Category" Then
 
                         'If it's a new category add it to the list
                         result = 0
@@ -101,7 +101,7 @@ Partial Public Class frmMainPage
             'Load the current profile xml file
             xmlDoc = New XmlDocument()
             xmlDoc.XmlResolver = Nothing
-            strFileLib = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & "_history.xml"
+            strFileLib = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & "_history.xml"
 
             'Load the history xml file
             xmlDoc.Load(strFileLib)
@@ -113,12 +113,12 @@ Partial Public Class frmMainPage
                 'Loop through the nodes in the profile
                 For x = 0 To currentNode.ChildNodes.Count - 1
 
-                    If currentNode.ChildNodes.Item(x).Name.ToString() = "File" Then
+                    If currentNode.ChildNodes.Item(x).Name = "File" Then
 
                         For z = 0 To currentNode.ChildNodes.Item(x).Attributes.Count - 1
 
-                            attrName = currentNode.ChildNodes.Item(x).Attributes.Item(z).Name.ToString()
-                            attrValue = currentNode.ChildNodes.Item(x).Attributes.Item(z).Value.ToString()
+                            attrName = currentNode.ChildNodes.Item(x).Attributes.Item(z).Name
+                            attrValue = currentNode.ChildNodes.Item(x).Attributes.Item(z).Value
 
                             If attrName = "MDP_Name" Then
                                 obrerenFileName = attrValue
@@ -175,7 +175,7 @@ Partial Public Class frmMainPage
             'Load the current profile xml file
             xmlDoc = New XmlDocument()
             xmlDoc.XmlResolver = Nothing
-            strHistoryFile = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & "_history.xml"
+            strHistoryFile = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & "_history.xml"
 
             'Load the history xml file
             xmlDoc.Load(strHistoryFile)
@@ -186,12 +186,12 @@ Partial Public Class frmMainPage
                 'Loop through the nodes in the profile
                 For x = 0 To currentNode.ChildNodes.Count - 1
 
-                    If currentNode.ChildNodes.Item(x).Name.ToString() = "File" Then
+                    If currentNode.ChildNodes.Item(x).Name = "File" Then
 
                         For z = 0 To currentNode.ChildNodes.Item(x).Attributes.Count - 1
 
-                            attrName = currentNode.ChildNodes.Item(x).Attributes.Item(z).Name.ToString()
-                            attrValue = currentNode.ChildNodes.Item(x).Attributes.Item(z).Value.ToString()
+                            attrName = currentNode.ChildNodes.Item(x).Attributes.Item(z).Name
+                            attrValue = currentNode.ChildNodes.Item(x).Attributes.Item(z).Value
 
                             If attrName = "Original_Name" Then
                                 originalNameText = attrValue
@@ -266,7 +266,7 @@ Partial Public Class frmMainPage
             'Get profile information for the selected category
             xmlDoc = New XmlDocument()
             xmlDoc.XmlResolver = Nothing
-            strProfileFile = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & ".xml"
+            strProfileFile = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml"
 
             xmlDoc.Load(strProfileFile)
             xmlProfiles = xmlDoc.GetElementsByTagName("Profile")
@@ -274,13 +274,13 @@ Partial Public Class frmMainPage
             For Each currentNode In xmlProfiles
                 For x As Integer = 0 To currentNode.ChildNodes.Count - 1
 
-                    If currentNode.ChildNodes.Item(x).Name.ToString() = "Site_ID" Then _
+                    If currentNode.ChildNodes.Item(x).Name = "Site_ID" Then _
                         siteID = currentNode.ChildNodes.Item(x).InnerText
 
-                    If currentNode.ChildNodes.Item(x).Name.ToString() = "Category" Then _
+                    If currentNode.ChildNodes.Item(x).Name = "Category" Then _
                         categoryName = currentNode.ChildNodes.Item(x).InnerText
 
-                    If currentNode.ChildNodes.Item(x).Name.ToString() = "Delete_Folder" Then _
+                    If currentNode.ChildNodes.Item(x).Name = "Delete_Folder" Then _
                         deleteFolder = currentNode.ChildNodes.Item(x).InnerText
 
                 Next
@@ -318,7 +318,7 @@ Partial Public Class frmMainPage
 
             xmlDoc = New XmlDocument()
             xmlDoc.XmlResolver = Nothing
-            strProfileFile = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & ".xml"
+            strProfileFile = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml"
 
             xmlDoc.Load(strProfileFile)
             xmlProfiles = xmlDoc.GetElementsByTagName("Library")
@@ -327,7 +327,7 @@ Partial Public Class frmMainPage
             For Each currentNode In xmlProfiles
                 For x = 0 To currentNode.ChildNodes.Count - 1
                     ' cmd is untyped, so this comparison is late bound.
-                    If currentNode.ChildNodes.Item(x).Name.ToString() = cmd Then
+                    If currentNode.ChildNodes.Item(x).Name = cmd Then
                         Return currentNode.ChildNodes.Item(x).InnerText
                     End If
                 Next

@@ -29,8 +29,8 @@ Partial Public Class frmMainPage
             my_sqlx += "from mdp_client_folder "
             my_sqlx += "where site_id = '[SID]' "
             my_sqlx += "and folder_type = '" + "PROFILE" + "' "
-            my_sqlx += "and computer_id = '" + sql_text(Environment.MachineName.ToString) + "' "
-            my_sqlx += "and security_id = '" + sql_text(Environment.UserName.ToString) + "' "
+            my_sqlx += "and computer_id = '" + sql_text(Environment.MachineName) + "' "
+            my_sqlx += "and security_id = '" + sql_text(Environment.UserName) + "' "
             my_sqlx += "and client_application = '" + "FSC" + "' "
             my_sqlx += "and " + random_and_for_query() + " "
             my_sqlx += "order by row_id desc"
@@ -79,8 +79,8 @@ Partial Public Class frmMainPage
                 my_sqlx += "select "
                 my_sqlx += "'[SID]',"
                 my_sqlx += "'" + "PROFILE" + "', "
-                my_sqlx += "'" + sql_text(Environment.MachineName.ToString) + "',"
-                my_sqlx += "'" + sql_text(Environment.UserName.ToString) + "',"
+                my_sqlx += "'" + sql_text(Environment.MachineName) + "',"
+                my_sqlx += "'" + sql_text(Environment.UserName) + "',"
                 my_sqlx += "'" + sql_text(Application.StartupPath) + "', "
                 my_sqlx += "'" + "FSC" + "' "
                 my_sqlx += "where " + random_and_for_query()
@@ -98,8 +98,8 @@ Partial Public Class frmMainPage
                     my_sqlx = "SELECT count(*) as cnt,'[" + Now() + "]' as ROWDATE,'[ROWEND]' as ROWEND "
                     my_sqlx += "from mdp_client_folder "
                     my_sqlx += "where site_id = '[SID]' "
-                    my_sqlx += "and computer_id = '" + sql_text(Environment.MachineName.ToString) + "' "
-                    my_sqlx += "and security_id = '" + sql_text(Environment.UserName.ToString) + "' "
+                    my_sqlx += "and computer_id = '" + sql_text(Environment.MachineName) + "' "
+                    my_sqlx += "and security_id = '" + sql_text(Environment.UserName) + "' "
                     my_sqlx += "and folder = '" + sql_text(Application.StartupPath) + "' "
                     my_sqlx += "and client_application = '" + "FSC" + "' "
                     my_sqlx += "and folder_type = 'PROFILE' "
@@ -132,8 +132,8 @@ Partial Public Class frmMainPage
                 my_sqlx = "update mdp_client_folder set folder = '" + sql_text(Application.StartupPath) + "' "
                 my_sqlx += "where site_id = '[SID]' "
                 my_sqlx += "and folder_type = '" + "PROFILE" + "' "
-                my_sqlx += "and computer_id = '" + sql_text(Environment.MachineName.ToString) + "' "
-                my_sqlx += "and security_id = '" + sql_text(Environment.UserName.ToString) + "' "
+                my_sqlx += "and computer_id = '" + sql_text(Environment.MachineName) + "' "
+                my_sqlx += "and security_id = '" + sql_text(Environment.UserName) + "' "
                 my_sqlx += "and client_application = '" + "FSC" + "' "
                 my_sqlx += "and " + random_and_for_query()
 
@@ -148,8 +148,8 @@ Partial Public Class frmMainPage
                     my_sqlx = "SELECT count(*) as cnt,'[" + Now() + "]' as ROWDATE,'[ROWEND]' as ROWEND "
                     my_sqlx += "from mdp_client_folder "
                     my_sqlx += "where site_id = '[SID]' "
-                    my_sqlx += "and computer_id = '" + sql_text(Environment.MachineName.ToString) + "' "
-                    my_sqlx += "and security_id = '" + sql_text(Environment.UserName.ToString) + "' "
+                    my_sqlx += "and computer_id = '" + sql_text(Environment.MachineName) + "' "
+                    my_sqlx += "and security_id = '" + sql_text(Environment.UserName) + "' "
                     my_sqlx += "and folder = '" + sql_text(Application.StartupPath) + "' "
                     my_sqlx += "and client_application = '" + "FSC" + "' "
                     my_sqlx += "and folder_type = 'PROFILE' "
@@ -238,14 +238,14 @@ Partial Public Class frmMainPage
 
         'now, check and see if this user_id exists...
 
-        mdp_log(product_id + ", Save FS Config", "Get Client Folder Document+FSC+" + Environment.UserName.ToString + ".")
+        mdp_log(product_id + ", Save FS Config", "Get Client Folder Document+FSC+" + Environment.UserName + ".")
         Dim my_sql As String = "SELECT *,'[" + Now() + "]' as ROWDATE,'[ROWEND]' as ROWEND "
         my_sql += "from mdp_client_folder "
         my_sql += "where site_id = '[SID]' "
-        my_sql += "and computer_id = '" + sql_text(Environment.MachineName.ToString) + "' "
+        my_sql += "and computer_id = '" + sql_text(Environment.MachineName) + "' "
         my_sql += "and client_application = '" + "FSC" + "' "
         my_sql += "and folder_type = 'DOCUMENT' "
-        my_sql += "and security_id = '" + sql_text(Environment.UserName.ToString) + "' "
+        my_sql += "and security_id = '" + sql_text(Environment.UserName) + "' "
         my_sql += "and " + random_and_for_query()
 
         webdata_sql = my_sql
@@ -255,12 +255,12 @@ Partial Public Class frmMainPage
         ' Unlike the PROFILE rows, duplicate DOCUMENT rows are not pruned. The update rewrites
         ' every matching row.
         If webdata_rowcnt = 0 Then 'need to insert...no folder exists...
-            mdp_log(product_id + ", Save FS Config", "Add Client Folder Document+FSC+" + Environment.UserName.ToString + ".")
+            mdp_log(product_id + ", Save FS Config", "Add Client Folder Document+FSC+" + Environment.UserName + ".")
             my_sql = "insert into mdp_client_folder (site_id, computer_id, security_id,folder,client_application,folder_type) "
             my_sql += "select "
             my_sql += "'[SID]',"
-            my_sql += "'" + sql_text(Environment.MachineName.ToString) + "',"
-            my_sql += "'" + sql_text(Environment.UserName.ToString) + "',"
+            my_sql += "'" + sql_text(Environment.MachineName) + "',"
+            my_sql += "'" + sql_text(Environment.UserName) + "',"
             my_sql += "'" + sql_text(folder_test) + "', "
             my_sql += "'" + "FSC" + "', "
             my_sql += "'" + "DOCUMENT" + "' "
@@ -268,11 +268,11 @@ Partial Public Class frmMainPage
             webdata_sql = my_sql
             webdata.ShowDialog()
         Else
-            mdp_log(product_id + ", Save FS Config", "Update Client Folder Document+FSC+" + Environment.UserName.ToString + ".")
+            mdp_log(product_id + ", Save FS Config", "Update Client Folder Document+FSC+" + Environment.UserName + ".")
             my_sql = "update mdp_client_folder set folder = '" + sql_text(folder_test) + "' "
             my_sql += "where site_id = '[SID]' "
-            my_sql += "and computer_id = '" + sql_text(Environment.MachineName.ToString) + "' "
-            my_sql += "and security_id = '" + sql_text(Environment.UserName.ToString) + "' "
+            my_sql += "and computer_id = '" + sql_text(Environment.MachineName) + "' "
+            my_sql += "and security_id = '" + sql_text(Environment.UserName) + "' "
             my_sql += "and client_application = '" + "FSC" + "' "
             my_sql += "and folder_type = 'DOCUMENT' "
             my_sql += "and " + random_and_for_query()

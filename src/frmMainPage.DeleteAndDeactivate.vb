@@ -170,8 +170,8 @@ Partial Public Class frmMainPage
                 sql = sql & "and folder_type = 'DOCUMENT' "
                 ' Apostrophes are doubled so machine and user names can sit inside SQL string
                 ' literals.
-                sql = sql & "and computer_id = '" & Replace(Environment.MachineName.ToString(), "'", "''") & "' "
-                sql = sql & "and security_id = '" & Replace(Environment.UserName.ToString(), "'", "''") & "' "
+                sql = sql & "and computer_id = '" & Replace(Environment.MachineName, "'", "''") & "' "
+                sql = sql & "and security_id = '" & Replace(Environment.UserName, "'", "''") & "' "
                 sql = sql & "and client_application = 'FSC' "
                 sql = sql & "and " & random_and_for_query()
                 webdata_sql = sql
@@ -226,7 +226,7 @@ Partial Public Class frmMainPage
 
         ' For profile folder "C:\P", site "S1" and user "user1" this gives
         ' "C:\P\MDPFSCA_S1_user1_history.xml".
-        history_file = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName.ToString() & "_history.xml"
+        history_file = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName & "_history.xml"
 
         If sw = "I" Then
             ' This marks rather than removes. Every row in the site with this exact file name is
@@ -335,7 +335,7 @@ Partial Public Class frmMainPage
                 ' The reduced profile list goes to a temporary file in the profile folder. It is
                 ' copied over the main file only when the category was found, and it is deleted
                 ' afterwards in both cases.
-                new_xml_file = i_profile_folder.Text & "\new_MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName.ToString() & ".xml"
+                new_xml_file = i_profile_folder.Text & "\new_MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName & ".xml"
                 ' new_xml_file = new configuration file 
 
                 XMLieWriter = New System.Xml.XmlTextWriter(new_xml_file, Nothing)
@@ -345,7 +345,7 @@ Partial Public Class frmMainPage
                 XMLieWriter.WriteStartElement("Library")
 
                 Try
-                    main_xml_file = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName.ToString() & ".xml"
+                    main_xml_file = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName & ".xml"
                     XMLDoc2 = New Xml.XmlDocument
                     ' With no resolver, loading does not fetch external DTDs or entities named in
                     ' the file.
@@ -370,39 +370,39 @@ Partial Public Class frmMainPage
 
                             delete_check = -1
                             For y = 0 To XMLNode2.ChildNodes.Count - 1
-                                If XMLNode2.ChildNodes.Item(y).Name.ToString() = "Site_ID" Then
+                                If XMLNode2.ChildNodes.Item(y).Name = "Site_ID" Then
                                     site_id = XMLNode2.ChildNodes.Item(y).InnerText
                                     arr_prof(prof_cnt, 0) = site_id
                                 End If
-                                If XMLNode2.ChildNodes.Item(y).Name.ToString() = "Category" Then
+                                If XMLNode2.ChildNodes.Item(y).Name = "Category" Then
                                     category = XMLNode2.ChildNodes.Item(y).InnerText
                                     arr_prof(prof_cnt, 1) = category
                                 End If
-                                If XMLNode2.ChildNodes.Item(y).Name.ToString() = "Upload_Folder" Then
+                                If XMLNode2.ChildNodes.Item(y).Name = "Upload_Folder" Then
                                     upload_folder = XMLNode2.ChildNodes.Item(y).InnerText
                                     arr_prof(prof_cnt, 2) = upload_folder
                                 End If
-                                If XMLNode2.ChildNodes.Item(y).Name.ToString() = "Delete_Folder" Then
+                                If XMLNode2.ChildNodes.Item(y).Name = "Delete_Folder" Then
                                     delete_folder = XMLNode2.ChildNodes.Item(y).InnerText
                                     arr_prof(prof_cnt, 3) = delete_folder
                                 End If
-                                If XMLNode2.ChildNodes.Item(y).Name.ToString() = "Approval_Email_Address" Then
+                                If XMLNode2.ChildNodes.Item(y).Name = "Approval_Email_Address" Then
                                     approval_email_address = XMLNode2.ChildNodes.Item(y).InnerText
                                     arr_prof(prof_cnt, 4) = approval_email_address
                                 End If
-                                If XMLNode2.ChildNodes.Item(y).Name.ToString() = "Display_Start" Then
+                                If XMLNode2.ChildNodes.Item(y).Name = "Display_Start" Then
                                     display_start = XMLNode2.ChildNodes.Item(y).InnerText
                                     arr_prof(prof_cnt, 5) = display_start
                                 End If
-                                If XMLNode2.ChildNodes.Item(y).Name.ToString() = "Display_Start_Date" Then
+                                If XMLNode2.ChildNodes.Item(y).Name = "Display_Start_Date" Then
                                     display_start_date = XMLNode2.ChildNodes.Item(y).InnerText
                                     arr_prof(prof_cnt, 6) = display_start_date
                                 End If
-                                If XMLNode2.ChildNodes.Item(y).Name.ToString() = "Display_End" Then
+                                If XMLNode2.ChildNodes.Item(y).Name = "Display_End" Then
                                     display_end = XMLNode2.ChildNodes.Item(y).InnerText
                                     arr_prof(prof_cnt, 7) = display_end
                                 End If
-                                If XMLNode2.ChildNodes.Item(y).Name.ToString() = "Display_End_Date" Then
+                                If XMLNode2.ChildNodes.Item(y).Name = "Display_End_Date" Then
                                     display_end_date = XMLNode2.ChildNodes.Item(y).InnerText
                                     arr_prof(prof_cnt, 8) = display_end_date
                                 End If
@@ -509,7 +509,7 @@ Partial Public Class frmMainPage
                 license_check = webdata_fields(1, get_column_id("account_id"))
                 sql = "delete mdp_license "
                 sql = sql & "where account_id = '" & Replace(license_check, "'", "''") & "' "
-                sql = sql & "and computer_id = '" & Replace(Environment.MachineName.ToString(), "'", "''") & "' "
+                sql = sql & "and computer_id = '" & Replace(Environment.MachineName, "'", "''") & "' "
                 ' The product id of the removed license depends on all_exe_in_one_folder: FSB when
                 ' it is True, otherwise FSCA.
                 If all_exe_in_one_folder() = True Then
@@ -517,16 +517,16 @@ Partial Public Class frmMainPage
                 Else
                     sql = sql & "and product_id = 'FSCA' "
                 End If
-                sql = sql & "and license_id = '" & Replace(Environment.UserName.ToString(), "'", "''") & "' "
+                sql = sql & "and license_id = '" & Replace(Environment.UserName, "'", "''") & "' "
                 sql = sql & "and " & random_and_for_query()
                 webdata_sql = sql
                 webdata.ShowDialog()
 
                 sql = "delete mdp_client_folder "
                 sql = sql & "where site_id = '[SID]' "
-                sql = sql & "and computer_id = '" & Replace(Environment.MachineName.ToString(), "'", "''") & "' "
+                sql = sql & "and computer_id = '" & Replace(Environment.MachineName, "'", "''") & "' "
                 sql = sql & "and client_application = 'FSCA' "
-                sql = sql & "and security_id = '" & Replace(Environment.UserName.ToString(), "'", "''") & "' "
+                sql = sql & "and security_id = '" & Replace(Environment.UserName, "'", "''") & "' "
                 sql = sql & "and " & random_and_for_query()
                 webdata_sql = sql
                 webdata.ShowDialog()

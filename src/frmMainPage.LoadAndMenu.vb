@@ -24,8 +24,8 @@ Partial Public Class frmMainPage
 
 
         '-- center screen  ------------------------------------------------------------------------------------------------------------------------------------------------
-        Me.Left = (CDbl(System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Width.ToString) / 2) - (Me.Width / 2)
-        Me.Top = (CDbl(System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height.ToString) / 2) - (Me.Height / 2)
+        Me.Left = (System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Width / 2) - (Me.Width / 2)
+        Me.Top = (System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height / 2) - (Me.Height / 2)
 
         '-- set form title  ------------------------------------------------------------------------------------------------------------------------------------------------
         Me.Text = My.Application.Info.Title
@@ -215,7 +215,7 @@ Partial Public Class frmMainPage
 
     Private Sub menuFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         '-- get menu item name     ------------------------------------------------------------------------------------------------------------------------------------------
-        Dim menu_item As String = sender.text.ToString
+        Dim menu_item As String = sender.text
 
         '-- select menu item and take action   ------------------------------------------------------------------------------------------------------------------------------
         Select Case menu_item
@@ -225,7 +225,7 @@ Partial Public Class frmMainPage
     End Sub
 
     Private Sub menuHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim menu_item As String = sender.text.ToString()
+        Dim menu_item As String = sender.text
 
         Select Case menu_item
             Case "&Help Contents"

@@ -87,8 +87,8 @@ Partial Public Class frmMainPage
                         z_fileowner = ""
                         z_filesource = ""
                         For p = 0 To h_node.ChildNodes.Item(s).Attributes.Count - 1
-                            z_title = h_node.ChildNodes.Item(s).Attributes.Item(p).Name.ToString
-                            z_value = h_node.ChildNodes.Item(s).Attributes.Item(p).Value.ToString
+                            z_title = h_node.ChildNodes.Item(s).Attributes.Item(p).Name
+                            z_value = h_node.ChildNodes.Item(s).Attributes.Item(p).Value
 
                             If z_title = "Original_Name" Then
                                 poldname = z_value
@@ -229,13 +229,13 @@ Partial Public Class frmMainPage
         Dim process_folder As String
         Dim security_id As String = ""
         Dim sc_folder As String = ""
-        Dim history_file As String = "MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & "_history.xml"
+        Dim history_file As String = "MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & "_history.xml"
         mdp_log(product_id & ", Counting Files", "Routine Begin.")
-        mdp_log(product_id & ", Counting Files", "Selecting Profile+FSCA+" & System.Environment.MachineName.ToString & ".")
+        mdp_log(product_id & ", Counting Files", "Selecting Profile+FSCA+" & System.Environment.MachineName & ".")
         Dim sql As String = "SELECT *,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "
         sql = sql & "from mdp_client_folder "
         sql = sql & "where site_id = '[SID]' "
-        sql = sql & "and computer_id = '" & System.Environment.MachineName.ToString & "' "
+        sql = sql & "and computer_id = '" & System.Environment.MachineName & "' "
         sql = sql & "and folder_type = 'PROFILE' "
         sql = sql & "and client_application = 'FSCA' "
         sql = sql & "and " & random_and_for_query() & " "
@@ -280,7 +280,7 @@ Partial Public Class frmMainPage
             For Each oFileInfo As System.IO.FileInfo In oFiles
                 ' Both names are lowercased before comparing, so the found name matches
                 ' mdpfsca_<site>_<user>.xml in any case.
-                If LCase(System.IO.Path.GetFileName(oFileInfo.FullName)) = LCase("mdpfsca_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml") Then
+                If LCase(System.IO.Path.GetFileName(oFileInfo.FullName)) = LCase("mdpfsca_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml") Then
                     Try
                         Dim xdoc As New System.Xml.XmlDocument
                         xdoc.Load(oFileInfo.FullName)
@@ -288,7 +288,7 @@ Partial Public Class frmMainPage
                         Dim pnode As System.Xml.XmlNode
                         For Each pnode In ProfileNodes
                             For i = 0 To pnode.ChildNodes.Count - 1
-                                Dim z_title As String = pnode.ChildNodes.Item(i).Name.ToString
+                                Dim z_title As String = pnode.ChildNodes.Item(i).Name
                                 If z_title = "Upload_Folder" Then
                                     sc_folder = pnode.ChildNodes.Item(i).InnerText
                                 ElseIf z_title = "Security_ID" Then

@@ -98,11 +98,11 @@ Partial Public Class frmMainPage
                         ' One settings file exists per site and Windows user. For example, profile
                         ' folder C:\Profiles, site 12 and user u1 give
                         ' C:\Profiles\MDPFSCA_12_u1.xml.
-                        configuration_file = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName.ToString & ".xml"
+                        configuration_file = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName & ".xml"
                         ' The new document is built in this separate file so the existing settings
                         ' file can still be read while writing. It is copied over the original and
                         ' deleted only after the writer is closed.
-                        temp_configuration_file = i_profile_folder.Text & "\new_MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName.ToString & ".xml"
+                        temp_configuration_file = i_profile_folder.Text & "\new_MDPFSCA_" & i_site_id.Text & "_" & Environment.UserName & ".xml"
                         '         --------------------------------------------------
                         '              Validate folder locations
                         '         --------------------------------------------------
@@ -196,7 +196,7 @@ Partial Public Class frmMainPage
                                                     ' Profile does not matter and unknown elements are
                                                     ' skipped.
                                                     For j = 0 To myXmlNode.ChildNodes.Count - 1
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Site_ID" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Site_ID" Then
                                                             site_id = myXmlNode.ChildNodes.Item(j).InnerText
 
                                                             site_id = i_site_id.Text
@@ -206,56 +206,56 @@ Partial Public Class frmMainPage
                                                         '         ----------------------------------
                                                         '       <Category>
                                                         '       </Category>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Category" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Category" Then
                                                             profile_category = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 1) = profile_category
                                                         End If
                                                         '         ----------------------------------
                                                         '       <Upload_Folder>
                                                         '       </Upload_Folder>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Upload_Folder" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Upload_Folder" Then
                                                             upload_folder = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 2) = upload_folder
                                                         End If
                                                         '         ----------------------------------
                                                         '       <Delete_Folder>
                                                         '       </Delete_Folder>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Delete_Folder" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Delete_Folder" Then
                                                             delete_folder = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 3) = delete_folder
                                                         End If
                                                         '         ----------------------------------
                                                         '       <Approval_Email_Address>
                                                         '       </Approval_Email_Address>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Approval_Email_Address" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Approval_Email_Address" Then
                                                             approval_email_address = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 4) = approval_email_address
                                                         End If
                                                         '         ----------------------------------
                                                         '       <Display_Start>
                                                         '       </Display_Start>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Display_Start" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Display_Start" Then
                                                             display_start = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 5) = display_start
                                                         End If
                                                         '         ----------------------------------
                                                         '       <Display_Start_Date>
                                                         '       </Display_Start_Date>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Display_Start_Date" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Display_Start_Date" Then
                                                             display_start_date = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 6) = display_start_date
                                                         End If
                                                         '         ----------------------------------
                                                         '       <Display_End>
                                                         '       </Display_End>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Display_End" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Display_End" Then
                                                             display_end = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 7) = display_end
                                                         End If
                                                         '         ----------------------------------
                                                         '       <Display_End_Date>
                                                         '       </Display_End_Date>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Display_End_Date" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Display_End_Date" Then
                                                             display_end_date = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 8) = display_end_date
 
@@ -263,21 +263,21 @@ Partial Public Class frmMainPage
                                                         '         ----------------------------------
                                                         '       <Security_ID>
                                                         '       </Security_ID>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Security_ID" Then
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Security_ID" Then
                                                             security_id = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 9) = security_id
                                                         End If
                                                         '         ----------------------------------
                                                         '       <Sync_Folder>
                                                         '       </Sync_Folder>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "Sync_Folder" Then  '3.0.2
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "Sync_Folder" Then  '3.0.2
                                                             sync_folder = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 10) = sync_folder
                                                         End If
                                                         '         ----------------------------------
                                                         '       <File_Type_Filter>
                                                         '       </File_Type_Filter>
-                                                        If myXmlNode.ChildNodes.Item(j).Name.ToString = "File_Type_Filter" Then '3.0.2
+                                                        If myXmlNode.ChildNodes.Item(j).Name = "File_Type_Filter" Then '3.0.2
                                                             file_type_filter = myXmlNode.ChildNodes.Item(j).InnerText
                                                             inputString(node_counter, 11) = file_type_filter
                                                         End If
@@ -377,7 +377,7 @@ Partial Public Class frmMainPage
                                         '         ----------------------------------
                                         '       <Security_ID>
                                         '       </Security_ID>
-                                        myXmlTextWriter.WriteElementString("Security_ID", Environment.UserName.ToString)
+                                        myXmlTextWriter.WriteElementString("Security_ID", Environment.UserName)
 
                                         '       </Profile>
                                         myXmlTextWriter.WriteEndElement()
@@ -667,8 +667,8 @@ Partial Public Class frmMainPage
             commandSet = commandSet + "and folder_type = 'PROFILE' "
             ' Single quotes in the machine and user names are doubled so they stay inside the SQL
             ' string literal, e.g. a'b becomes a''b.
-            commandSet = commandSet + "and computer_id = '" & Replace(Environment.MachineName.ToString, "'", "''") & "' "
-            commandSet = commandSet + "and security_id = '" & Replace(Environment.UserName.ToString, "'", "''") & "' "
+            commandSet = commandSet + "and computer_id = '" & Replace(Environment.MachineName, "'", "''") & "' "
+            commandSet = commandSet + "and security_id = '" & Replace(Environment.UserName, "'", "''") & "' "
             commandSet = commandSet + "and client_application = 'FSC' "
             commandSet = commandSet + "and " & random_and_for_query() & " "
             ' Newest row_id first: row 1 of webdata_fields is the one kept and used, and rows 2
@@ -723,14 +723,14 @@ Partial Public Class frmMainPage
                 ' Site_ID must come before Enable_Category_Approval and Approval. Children before
                 ' it are checked against the site_id of the previous Account.
                 For rx_loop = 0 To i_loop_node.ChildNodes.Count - 1
-                    If i_loop_node.ChildNodes.Item(rx_loop).Name.ToString = "Site_ID" Then
+                    If i_loop_node.ChildNodes.Item(rx_loop).Name = "Site_ID" Then
                         site_id = i_loop_node.ChildNodes.Item(rx_loop).InnerText
                     End If
                     '*************************************************************************************
                     ' 3.2.0.1   08/28/2017  BugFix  Remove duplicate category error.
                     If site_id = Me.i_site_id.Text Then
 
-                        If i_loop_node.ChildNodes.Item(rx_loop).Name.ToString = "Enable_Category_Approval" Then
+                        If i_loop_node.ChildNodes.Item(rx_loop).Name = "Enable_Category_Approval" Then
                             ' Any casing of "yes" enables the grid, and any other value disables
                             ' it. An Account with no Enable_Category_Approval child leaves the
                             ' grid as it was.
@@ -741,7 +741,7 @@ Partial Public Class frmMainPage
                             End If
                         End If
 
-                        If i_loop_node.ChildNodes.Item(rx_loop).Name.ToString = "Approval" Then
+                        If i_loop_node.ChildNodes.Item(rx_loop).Name = "Approval" Then
 
                             xml_Category = ""
                             xml_Approval = ""
@@ -751,8 +751,8 @@ Partial Public Class frmMainPage
                             ' attributes are ignored.
                             For attribute_loop = 0 To i_loop_node.ChildNodes.Item(rx_loop).Attributes.Count - 1
 
-                                xml_attribute_name = i_loop_node.ChildNodes.Item(rx_loop).Attributes.Item(attribute_loop).Name.ToString
-                                strAttributeText = i_loop_node.ChildNodes.Item(rx_loop).Attributes.Item(attribute_loop).Value.ToString
+                                xml_attribute_name = i_loop_node.ChildNodes.Item(rx_loop).Attributes.Item(attribute_loop).Name
+                                strAttributeText = i_loop_node.ChildNodes.Item(rx_loop).Attributes.Item(attribute_loop).Value
 
                                 If xml_attribute_name = "Category" Then xml_Category = strAttributeText
                                 If xml_attribute_name = "Required" Then xml_Approval = strAttributeText

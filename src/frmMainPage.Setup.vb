@@ -64,11 +64,11 @@ Partial Public Class frmMainPage
                         ' Children are matched by name, so their order within an Account does not
                         ' matter.
                         For i = 0 To nodes.ChildNodes.Count - 1
-                            If nodes.ChildNodes.Item(i).Name.ToString = "Site_ID" Then mysite_id = nodes.ChildNodes.Item(i).InnerText
-                            If nodes.ChildNodes.Item(i).Name.ToString = "Site_Name" Then mysite_name = nodes.ChildNodes.Item(i).InnerText
-                            If nodes.ChildNodes.Item(i).Name.ToString = "User_ID" Then myuser_id = nodes.ChildNodes.Item(i).InnerText
-                            If nodes.ChildNodes.Item(i).Name.ToString = "User_Password" Then myuser_password = nodes.ChildNodes.Item(i).InnerText
-                            If nodes.ChildNodes.Item(i).Name.ToString = "Profile_Folder" Then myprofile_folder = nodes.ChildNodes.Item(i).InnerText
+                            If nodes.ChildNodes.Item(i).Name = "Site_ID" Then mysite_id = nodes.ChildNodes.Item(i).InnerText
+                            If nodes.ChildNodes.Item(i).Name = "Site_Name" Then mysite_name = nodes.ChildNodes.Item(i).InnerText
+                            If nodes.ChildNodes.Item(i).Name = "User_ID" Then myuser_id = nodes.ChildNodes.Item(i).InnerText
+                            If nodes.ChildNodes.Item(i).Name = "User_Password" Then myuser_password = nodes.ChildNodes.Item(i).InnerText
+                            If nodes.ChildNodes.Item(i).Name = "Profile_Folder" Then myprofile_folder = nodes.ChildNodes.Item(i).InnerText
                         Next
                         ' Accounts for other sites are copied through unchanged.
                         If mysite_id <> i_site_id.Text Then
@@ -109,16 +109,16 @@ Partial Public Class frmMainPage
                             ' Profile files are named folder\MDPFSCA_<site>_<user>.xml, e.g. site
                             ' 7 and user admin give C:\P\MDPFSCA_7_admin.xml. The history file
                             ' adds "_history" before ".xml".
-                            mystatement = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml"
-                            FileCopy(o_previous_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml", mystatement)
-                            mystatement_history = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & "_history.xml"
-                            FileCopy(o_previous_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & "_history.xml", mystatement_history)
+                            mystatement = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml"
+                            FileCopy(o_previous_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml", mystatement)
+                            mystatement_history = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & "_history.xml"
+                            FileCopy(o_previous_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & "_history.xml", mystatement_history)
                             ' The old copies are removed only when both new files exist. If either
                             ' copy throws, the Catch skips both Kills and the files stay in the
                             ' old folder.
                             If Dir(mystatement, FileAttribute.Normal) <> "" And Dir(mystatement_history, FileAttribute.Normal) <> "" Then
-                                Kill(o_previous_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml")
-                                Kill(o_previous_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & "_history.xml")
+                                Kill(o_previous_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml")
+                                Kill(o_previous_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & "_history.xml")
                             End If
                         End If
                     Catch ex As Exception : End Try
@@ -132,10 +132,10 @@ Partial Public Class frmMainPage
                 mystatement = mystatement & "where site_id = '[SID]' "
                 ' Machine and user names are embedded in single-quoted literals, so each quote is
                 ' doubled.
-                mystatement = mystatement & "and computer_id = '" & Replace(System.Environment.MachineName.ToString, "'", "''") & "' "
+                mystatement = mystatement & "and computer_id = '" & Replace(System.Environment.MachineName, "'", "''") & "' "
                 mystatement = mystatement & "and client_application = 'FSCA' "
                 mystatement = mystatement & "and folder_type = 'PROFILE' "
-                mystatement = mystatement & "and security_id = '" & Replace(System.Environment.UserName.ToString, "'", "''") & "' "
+                mystatement = mystatement & "and security_id = '" & Replace(System.Environment.UserName, "'", "''") & "' "
                 mystatement = mystatement & "and " & random_and_for_query() & " "
                 mystatement = mystatement & "order by row_id desc"
                 webdata_sql = mystatement
@@ -166,8 +166,8 @@ Partial Public Class frmMainPage
                     mystatement = "insert into mdp_client_folder (site_id,  computer_id, security_id,folder,client_application,folder_type) "
                     mystatement = mystatement & "select "
                     mystatement = mystatement & "'[SID]',"
-                    mystatement = mystatement & "'" & Replace(System.Environment.MachineName.ToString, "'", "''") & "',"
-                    mystatement = mystatement & "'" & Replace(System.Environment.UserName.ToString, "'", "''") & "',"
+                    mystatement = mystatement & "'" & Replace(System.Environment.MachineName, "'", "''") & "',"
+                    mystatement = mystatement & "'" & Replace(System.Environment.UserName, "'", "''") & "',"
                     mystatement = mystatement & "'" & Replace(i_profile_folder.Text, "'", "''") & "', "
                     mystatement = mystatement & "'FSCA', "
                     mystatement = mystatement & "'PROFILE' "
@@ -179,8 +179,8 @@ Partial Public Class frmMainPage
                 Else
                     mystatement = "update mdp_client_folder set folder = '" & Replace(i_profile_folder.Text, "'", "''") & "' "
                     mystatement = mystatement & "where site_id = '[SID]' "
-                    mystatement = mystatement & "and computer_id = '" & Replace(System.Environment.MachineName.ToString, "'", "''") & "' "
-                    mystatement = mystatement & "and security_id = '" & Replace(System.Environment.UserName.ToString, "'", "''") & "' "
+                    mystatement = mystatement & "and computer_id = '" & Replace(System.Environment.MachineName, "'", "''") & "' "
+                    mystatement = mystatement & "and security_id = '" & Replace(System.Environment.UserName, "'", "''") & "' "
                     mystatement = mystatement & "and client_application = 'FSCA' "
                     mystatement = mystatement & "and folder_type = 'PROFILE' "
                     mystatement = mystatement & "and " & random_and_for_query()
@@ -236,8 +236,8 @@ Partial Public Class frmMainPage
                 For i = 0 To nodes.ChildNodes.Count - 1
                     ' mysiteid is filled as children are walked, so Site_ID must come before
                     ' Profile_Folder inside an Account for the folder to be matched.
-                    If nodes.ChildNodes.Item(i).Name.ToString = "Site_ID" Then mysiteid = nodes.ChildNodes.Item(i).InnerText
-                    If nodes.ChildNodes.Item(i).Name.ToString = "Profile_Folder" Then
+                    If nodes.ChildNodes.Item(i).Name = "Site_ID" Then mysiteid = nodes.ChildNodes.Item(i).InnerText
+                    If nodes.ChildNodes.Item(i).Name = "Profile_Folder" Then
                         If mysiteid = i_site_id.Text Then
                             If Directory.Exists(nodes.ChildNodes.Item(i).InnerText) Then
                                 i_profile_folder.Text = nodes.ChildNodes.Item(i).InnerText
@@ -371,7 +371,7 @@ Partial Public Class frmMainPage
         Try
             Dim xmldoc As New XmlDocument
             ' This is the same profile file that save_setup moves when the folder changes.
-            Dim myconfig_file As String = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml"
+            Dim myconfig_file As String = i_profile_folder.Text & "\MDPFSCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml"
             xmldoc.XmlResolver = Nothing
             xmldoc.Load(myconfig_file)
             Dim xmlnode As XmlNodeList = xmldoc.GetElementsByTagName("Profile")
@@ -381,7 +381,7 @@ Partial Public Class frmMainPage
                 mycategory = "" : myupload_folder = "" : mydelete_folder = "" : mysync_folder = "" : myfile_type_filter = "" : myapproval_email = ""
                 mydisplay_start = "" : mydisplay_start_date = "" : mydisplay_end = "" : mydisplay_end_date = ""
                 For i = 0 To nodes.ChildNodes.Count - 1
-                    Dim myconfig_value As String = nodes.ChildNodes.Item(i).Name.ToString
+                    Dim myconfig_value As String = nodes.ChildNodes.Item(i).Name
                     Select Case True
                         Case myconfig_value = "Category"
                             mycategory = nodes.ChildNodes.Item(i).InnerText
