@@ -424,7 +424,7 @@ Partial Public Class frmMainPage
     ''' Runs on every edit of the category text. It always marks the profile as changed and clears
     ''' the detail fields.
     ''' </summary>
-    Private Sub o_category_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles i_category.TextChanged
+    Private Sub i_category_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles i_category.TextChanged
         'Purpose:   Use to set the changed flag when a new category is entered
         Dim result As Integer
         Dim x As Integer
@@ -469,7 +469,7 @@ Partial Public Class frmMainPage
         End If
     End Sub
 
-    Private Sub o_display_start_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles i_display_start.SelectedIndexChanged
+    Private Sub i_display_start_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles i_display_start.SelectedIndexChanged
         'Purpose:   If the user selects a new display start date change the color of the update button
         o_profile_changed.Checked = True
         ' The update button is only highlighted when a category is present.
@@ -490,7 +490,7 @@ Partial Public Class frmMainPage
         End If
     End Sub
 
-    Private Sub o_display_end_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles i_display_end.SelectedIndexChanged
+    Private Sub i_display_end_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles i_display_end.SelectedIndexChanged
         'Purpose:   If the user selects a new display end date change the color of the update button
         o_profile_changed.Checked = True
         If i_category.Text <> "" Then

@@ -638,7 +638,7 @@ Partial Public Class frmMainPage
 
         Dim c_folder_location As String
         Dim site_id As String
-        Dim strFileName As String
+        Dim row_id_list As String
         Dim xml_attribute_name As String
         Dim strAttributeText As String
         Dim commandSet As String
@@ -649,7 +649,7 @@ Partial Public Class frmMainPage
         Dim result_document As XmlDocument
 
 
-        Dim xml_Node, xml_Category, xml_Approval, xml_Email As String
+        Dim xml_Pending_Review, xml_Category, xml_Required, xml_Email As String
 
         Dim rx_loop, attribute_count, attribute_loop As Integer
         Dim load_error As System.Exception
@@ -685,16 +685,16 @@ Partial Public Class frmMainPage
                 ' webdata_rowcnt = 5, the row_ids of rows 2, 3 and 4 are deleted. A failed delete
                 ' is ignored and loading continues.
                 If webdata_rowcnt > 2 Then
-                    strFileName = ""
+                    row_id_list = ""
                     For rx_loop = 2 To webdata_rowcnt - 1
                         ' Builds the list for the IN clause with a comma between ids and none
                         ' after the last, e.g. "41,37,12".
-                        strFileName += webdata_fields(rx_loop, get_column_id("row_id"))
-                        If rx_loop <> webdata_rowcnt - 1 Then strFileName += ","
+                        row_id_list += webdata_fields(rx_loop, get_column_id("row_id"))
+                        If rx_loop <> webdata_rowcnt - 1 Then row_id_list += ","
                     Next rx_loop
                     commandSet = "delete mdp_client_folder "
                     commandSet = commandSet + "where site_id = '[SID]' "
-                    commandSet = commandSet + "and row_id in (" & strFileName & ") and "
+                    commandSet = commandSet + "and row_id in (" & row_id_list & ") and "
                     commandSet = commandSet + random_and_for_query()
                     If log_sql_statements = True Then mdp_log(product_id + ", Read FS Configuration", ">>>>>QUERY(24):  " + Replace(commandSet, "mdp_", "table_name_"))
                     webdata_sql = commandSet
@@ -744,9 +744,9 @@ Partial Public Class frmMainPage
                         If i_loop_node.ChildNodes.Item(rx_loop).Name = "Approval" Then
 
                             xml_Category = ""
-                            xml_Approval = ""
+                            xml_Required = ""
                             xml_Email = ""
-                            xml_Node = ""
+                            xml_Pending_Review = ""
                             ' Attributes are matched by exact, case-sensitive name, and unknown
                             ' attributes are ignored.
                             For attribute_loop = 0 To i_loop_node.ChildNodes.Item(rx_loop).Attributes.Count - 1
@@ -755,15 +755,15 @@ Partial Public Class frmMainPage
                                 strAttributeText = i_loop_node.ChildNodes.Item(rx_loop).Attributes.Item(attribute_loop).Value
 
                                 If xml_attribute_name = "Category" Then xml_Category = strAttributeText
-                                If xml_attribute_name = "Required" Then xml_Approval = strAttributeText
+                                If xml_attribute_name = "Required" Then xml_Required = strAttributeText
                                 If xml_attribute_name = "Email_Address" Then xml_Email = strAttributeText
-                                If xml_attribute_name = "Pending_Review" Then xml_Node = strAttributeText
+                                If xml_attribute_name = "Pending_Review" Then xml_Pending_Review = strAttributeText
                             Next attribute_loop
                             ' An Approval element without a Category attribute is skipped. Missing
                             ' Required, Email_Address or Pending_Review attributes are passed as
                             ' "".
                             If xml_Category <> "" Then
-                                Call add_category_to_list(xml_Approval, xml_Category, xml_Email, xml_Node)
+                                Call add_category_to_list(xml_Required, xml_Category, xml_Email, xml_Pending_Review)
                             End If
                         End If
                     End If

@@ -10,7 +10,7 @@ Partial Public Class frmMainPage
         Dim myuser_id As String = ""
         Dim myuser_password As String = ""
         Dim myprofile_folder As String = ""
-        Dim mytab_id As Integer = -1
+        Dim box_settings_complete As Integer = -1
         Dim mystatement As String
         Dim mystatement_history As String
         Dim myrowid As String
@@ -18,22 +18,22 @@ Partial Public Class frmMainPage
         ' save.
         If i_use_my_box_account.Checked = True Then
             If o_box_password.Text = "" Then
-                mytab_id = 0
+                box_settings_complete = 0
             End If
             If o_box_login.Text = "" Then
-                mytab_id = 0
+                box_settings_complete = 0
             End If
             If o_box_api_key.Text = "" Then
-                mytab_id = 0
+                box_settings_complete = 0
             End If
             If o_box_authorization_ticket.Text = "" Then
-                mytab_id = 0
+                box_settings_complete = 0
             End If
         End If
 
-        ' mytab_id stays -1 unless Box is in use and one of its four fields is empty. Only -1 lets
-        ' the setup be saved.
-        If mytab_id = -1 Then
+        ' box_settings_complete stays -1 unless Box is in use and one of its four fields is empty.
+        ' Only -1 lets the setup be saved.
+        If box_settings_complete = -1 Then
             If o_setup_has_changed.Checked = True Then
                 '
                 ' ******** Setup info has changed

@@ -439,7 +439,7 @@ Partial Public Class frmMainPage
         o_login_credentials_changed.Checked = True
     End Sub
 
-    Private Sub b_request_demo_account_Click(sender As System.Object, e As System.EventArgs) Handles bb_request_demo_account.Click
+    Private Sub bb_request_demo_account_Click(sender As System.Object, e As System.EventArgs) Handles bb_request_demo_account.Click
         If InStr(LCase(webdata_functions.webdata_url), "localhost") > 0 Then
             System.Diagnostics.Process.Start("http://localhost:10269/senddemoaccount.aspx")
         Else
