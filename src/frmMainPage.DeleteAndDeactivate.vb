@@ -160,8 +160,8 @@ Partial Public Class frmMainPage
 
         If i_uploaded_file_list.Text <> "" Then
             ans = MsgBox("File to be deleted:  " & i_uploaded_file_list.Text & vbCrLf & vbCrLf & "This file will be physically deleted from the web site and all references to it on the web site will be removed." & vbCrLf & vbCrLf & "Are you sure you want to delete this file from the website?", MsgBoxStyle.YesNo, "Delete File From Web Site")
-            ' 6 is the Yes result; any other answer leaves everything unchanged.
-            If ans = 6 Then
+            ' Any answer other than Yes leaves everything unchanged.
+            If ans = vbYes Then
 
                 ' check for transactions against the file name
                 sql = "SELECT *,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "
@@ -323,7 +323,7 @@ Partial Public Class frmMainPage
 
         If i_category.Text <> "" Then
             answer = MsgBox("Are you sure you want to delete the '" & i_category.Text & " profile?" & vbCrLf & vbCrLf & "ALL documents associated with this profile will be physically removed from the web site.", MsgBoxStyle.YesNo, "Delete Profile")
-            If answer = 6 Then
+            If answer = vbYes Then
 
                 ' delete the approved or rejected documents from the website now.
 
@@ -495,7 +495,7 @@ Partial Public Class frmMainPage
         Dim ans As Integer
         ans = MsgBox("Are you sure you want to deactivate this license?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.SystemModal, "Deactivate License")
         ' Only Yes proceeds. No and Cancel just restore the button colour.
-        If ans = 6 Then
+        If ans = vbYes Then
 
             sql = "SELECT account_id,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "
             sql = sql & "from mdp_site "

@@ -298,7 +298,7 @@ Partial Public Class frmMainPage
 
                 response = MsgBox(msg, MsgBoxStyle.YesNoCancel, "Box.com Confirmation")
 
-                If response = 6 Then  'Yes
+                If response = vbYes Then
 
                     o_box_authorization_ticket.Text = "" 'new ticket if folder is not found.
                     o_box_authorization_ticket.Refresh()
