@@ -253,7 +253,6 @@ Partial Public Class frmMainPage
     Private Sub get_delete_folder()
         'Purpose:   Get the delete folder value for the current category
         Dim siteID As String
-        Dim attrValue As String
         Dim strProfileFile As String
         Dim categoryName As String
         Dim deleteFolder As String
@@ -349,7 +348,6 @@ Partial Public Class frmMainPage
         '           still reside in the original directory.  To prevent move all profiles and delete all other file.
         Dim FD As New FolderBrowserDialog
         Dim result As DialogResult
-        Dim strStartFolder As String
 
         ' When all_exe_in_one_folder returns True the profile folder cannot be changed here.
         If all_exe_in_one_folder() = False Then

@@ -155,7 +155,7 @@ Partial Public Class frmMainPage
 
     Private Sub b_delete_document_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b_delete_document_2.Click
         Dim ans As Integer
-        Dim sql, search, folder, display_start_date, file_part As String
+        Dim sql, folder, file_part As String
         Dim mdp_check As Integer
 
         If i_uploaded_file_list.Text <> "" Then
@@ -220,8 +220,8 @@ Partial Public Class frmMainPage
     ''' are blanked afterwards in both cases.
     ''' </summary>
     Private Sub delete_file_and_history(ByVal fle, ByVal wf, ByVal sw)
-        Dim sql, search, folder, display_start_date As String
-        Dim x, y, z As Integer
+        Dim sql As String
+        Dim x As Integer
         Dim history_file As String
 
         ' For profile folder "C:\P", site "S1" and user "user1" this gives
@@ -275,51 +275,32 @@ Partial Public Class frmMainPage
     End Sub
     Private Sub b_profile_delete_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b_profile_delete_2.Click
         Dim answer As Integer
-        Dim xml_file, sql As String
+        Dim sql As String
         Dim XMLDoc2 As Xml.XmlDocument
         Dim XMLNode2 As Xml.XmlNode
         Dim XMLProf As Xml.XmlNodeList
-        Dim prof_img(,,) As String
-        Dim prof_src(,) As String
-        Dim prof_prm(,,) As String
         Dim arr_prof(,) As String
         Dim site_id As String
-        Dim category, upload_folder, src_folder, approval_email_address, display_start, display_end As String
+        Dim category, upload_folder, approval_email_address, display_start, display_end As String
         Dim display_start_date, display_end_date, delete_folder As String
-        Dim imgcnt, prmcnt, arr_size As Integer
-        Dim x, c, y, z, prof_cnt, category_search, display_search As Integer
-        Dim display_seq_search, processed_document_folder, image_seq_no, param_seq_no As String
+        Dim arr_size As Integer
+        Dim x, y, z, prof_cnt, category_search As Integer
         Dim new_xml_file As String
         Dim list_category As String
         Dim XMLieWriter As System.Xml.XmlTextWriter
         Dim main_xml_file As String
         Dim in_category As String
-        Dim delete_check As Integer
-        Dim delete_date, process_date, history_folder, update_batch_id As String
-        Dim param_no, participant_list, language_id, property_type, appraiser_id As String
-        Dim appraiser_assg_id, borrower, insert_folder As String
 
         category = ""
         upload_folder = ""
         delete_folder = ""
-        src_folder = ""
         approval_email_address = ""
-        participant_list = ""
-        language_id = ""
-        property_type = ""
-        appraiser_id = ""
-        appraiser_assg_id = ""
-        borrower = ""
-        insert_folder = ""
 
         ' ReDim(100, ...) allows indexes 0 to 100, so up to 101 profiles fit. One more raises an
         ' exception, the Catch below discards the temporary file, the main profile file stays as
         ' it was and a message says so.
         arr_size = 100
         ReDim arr_prof(arr_size, 9)
-        ReDim prof_src(arr_size, 4)
-        ReDim prof_prm(arr_size, 2, 5)
-        ReDim prof_img(arr_size, 100, 3)
 
         If i_category.Text <> "" Then
             answer = MsgBox("Are you sure you want to delete the '" & i_category.Text & " profile?" & vbCrLf & vbCrLf & "ALL documents associated with this profile will be physically removed from the web site.", MsgBoxStyle.YesNo, "Delete Profile")
@@ -368,7 +349,6 @@ Partial Public Class frmMainPage
                         Else
                             ' y = subtags under category
 
-                            delete_check = -1
                             For y = 0 To XMLNode2.ChildNodes.Count - 1
                                 If XMLNode2.ChildNodes.Item(y).Name = "Site_ID" Then
                                     site_id = XMLNode2.ChildNodes.Item(y).InnerText
@@ -414,7 +394,6 @@ Partial Public Class frmMainPage
                     ' start to recreate xml file without the one to delete
                     in_category = i_category.Text
                     x = 0
-                    display_search = 0
                     category_search = 0
 
                     For z = 0 To prof_cnt

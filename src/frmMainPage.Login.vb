@@ -70,10 +70,8 @@ Partial Public Class frmMainPage
 
     Private Sub login()
 
-        Dim my_command As String
         Dim my_email_address As String
         Dim my_password As String
-        Dim my_db As String
         Dim my_sql As String
         Dim my_encryption_account_id As String
         Dim my_encryption_account_password As String

@@ -27,7 +27,6 @@ Partial Public Class frmMainPage
         Dim display_end As String = ""
         Dim display_start_date As String = ""
         Dim display_end_date As String = ""
-        Dim s_item As String
 
         Dim security_id As String = ""
         Dim check_for_configuration_file As String = ""
@@ -39,7 +38,7 @@ Partial Public Class frmMainPage
         Dim overwrite_reason(0 To max_category_cnt, 0 To 2, 0 To 5) As String
         Dim approval_category_enabled_reason(0 To max_category_cnt, 0 To 100, 0 To 3) As String
 
-        Dim i, j, k, g, X, change_cnt As Integer
+        Dim j, k, change_cnt As Integer
         Dim change_error_notes As String = ""
 
         Dim error_value As Integer
@@ -190,7 +189,6 @@ Partial Public Class frmMainPage
                                                 k = 0
                                                 If myXmlNode.NodeType = XmlNodeType.XmlDeclaration Then
                                                 Else
-                                                    g = -1
                                                     ' Child elements are matched by exact,
                                                     ' case-sensitive name, so their order inside a
                                                     ' Profile does not matter and unknown elements are
@@ -554,14 +552,13 @@ Partial Public Class frmMainPage
     Private Sub b_select_upload_folder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles b_select_upload_folder.Click
         '****************************************************
         Dim fsfd As New FolderBrowserDialog
-        Dim dlgresult As DialogResult
 
 
         fsfd.Description = "Select the Folder"
         fsfd.ShowNewFolderButton = False
         ' Cancel is not handled separately; the path the dialog leaves goes through the same
         ' checks below.
-        dlgresult = fsfd.ShowDialog()
+        fsfd.ShowDialog()
 
         ' A path containing "&" is refused, and the current upload folder is cleared.
         If InStr(fsfd.SelectedPath, "&") = 0 Then
@@ -651,7 +648,7 @@ Partial Public Class frmMainPage
 
         Dim xml_Pending_Review, xml_Category, xml_Required, xml_Email As String
 
-        Dim rx_loop, attribute_count, attribute_loop As Integer
+        Dim rx_loop, attribute_loop As Integer
         Dim load_error As System.Exception
 
 

@@ -315,7 +315,7 @@ Partial Public Class frmMainPage
         Dim f As New FolderBrowserDialog
         f.Description = "Select the Folder"
         f.ShowNewFolderButton = False
-        Dim folderresult As DialogResult = f.ShowDialog
+        f.ShowDialog()
         '
         If validate_file_folder(f.SelectedPath) = True Then
             ' Paths are compared case-insensitively, so "C:\Docs" and "c:\docs" count as the same

@@ -40,11 +40,7 @@ Partial Public Class frmMainPage
     End Sub
 
     Private Sub o_tabs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles o_tabs.Click
-        Dim ta As Integer
-        Dim tp As TabPage
-        ta = o_tabs.SelectedIndex
-        tp = o_tabs.SelectedTab
-        If InStr(tp.Text, "Delete") Then
+        If InStr(o_tabs.SelectedTab.Text, "Delete") Then
             read_fs_configuration()
         End If
     End Sub
